@@ -65,7 +65,7 @@ Namespace Global.GardeVel
                     Case Themes.MSN_Login_Button : painter.DrawTheme(e, s, ShowTextEffects, BackColor)
                     Case Themes.Aqua_Button, Themes.Macintosh : painter.DrawTheme(e, s, ShowTextEffects, ThemeColor)
                     Case Themes.Hover_3D_Button : painter.DrawTheme(e, s, ShowTextEffects, Focused)
-                    Case Else : painter.DrawTheme(e, s, ShowTextEffects, ThemeColor, Focused)
+                    Case Themes.Office_XP_Button, Themes.Office_2003 : painter.DrawTheme(e, s, ShowTextEffects, ThemeColor, Focused)
                 End Select
             End If
             If Image IsNot Nothing Then painter.DrawImage(e, Image, ImageAlign)
@@ -121,11 +121,6 @@ Namespace Global.GardeVel
         Protected Overrides Sub OnLostFocus(ByVal e As EventArgs)
             Invalidate()
             MyBase.OnLostFocus(e)
-        End Sub
-
-        Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
-            Invalidate()
-            MyBase.OnEnabledChanged(e)
         End Sub
 
         ''' <summary>

@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Reflection
 Imports GardeVel
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
