@@ -11,7 +11,7 @@ Public Class CoolButtonTests
         GetType(Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {e})
     End Sub
 
-    Friend Shared Function Painted(ByVal button As CoolButton) As Bitmap
+    Private Shared Function Painted(ByVal button As CoolButton) As Bitmap
         Dim bmp As New Bitmap(button.Width, button.Height)
         button.DrawToBitmap(bmp, New Rectangle(0, 0, button.Width, button.Height))
         Return bmp
@@ -27,10 +27,11 @@ Public Class CoolButtonTests
 
     <Fact>
     Public Sub ThemePaintsItsPainterWithThemeColor()
-        Dim b As New CoolButton With {.Size = New Size(100, 30), .ThemeColor = Color.SteelBlue, .BackColor = Color.Gold}
+        Dim b As New CoolButton With {.Size = New Size(100, 30), .ThemeColor = Color.Tomato, .BackColor = Color.Gold}
         ' Macintosh, the default theme: its face is ThemeColor, inside a white top-left rim.
-        Assert.Equal(Color.SteelBlue.ToArgb(), Painted(b).GetPixel(5, 10).ToArgb())
-        Assert.Equal(Color.White.ToArgb(), Painted(b).GetPixel(2, 10).ToArgb())
+        Dim mac As Bitmap = Painted(b)
+        Assert.Equal(Color.Tomato.ToArgb(), mac.GetPixel(5, 10).ToArgb())
+        Assert.Equal(Color.White.ToArgb(), mac.GetPixel(2, 10).ToArgb())
         ' Office XP paints nothing at rest, so BackColor shows.
         b.ButtonTheme = CoolButton.Themes.Office_XP_Button
         Assert.Equal(Color.Gold.ToArgb(), Painted(b).GetPixel(5, 10).ToArgb())
