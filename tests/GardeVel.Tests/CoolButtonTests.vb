@@ -84,6 +84,18 @@ Public Class CoolButtonTests
     End Sub
 
     <Fact>
+    Public Sub CaptionShowsForeColorAndItsShadowOnlyWithTextEffects()
+        ' Macintosh draws this "I" as a Lime stem at x 20 to 22, y 8 to 21, and its shadow, half
+        ' white over the face, one pixel down and right of it.
+        Dim b As New CoolButton With {.Size = New Size(40, 30), .Text = "I", .Font = New Font("DejaVu Sans", 14, FontStyle.Bold), .ForeColor = Color.Lime}
+        Dim withEffects As Bitmap = Painted(b)
+        Assert.Equal(Color.Lime.ToArgb(), withEffects.GetPixel(21, 15).ToArgb())
+        Assert.Equal(Color.FromArgb(163, 193, 218).ToArgb(), withEffects.GetPixel(23, 22).ToArgb())
+        b.ShowTextEffects = False
+        Assert.Equal(b.ThemeColor.ToArgb(), Painted(b).GetPixel(23, 22).ToArgb())
+    End Sub
+
+    <Fact>
     Public Sub ClickReachesTheClickHandler()
         Dim b As New CoolButton
         Dim clicks As Integer
