@@ -30,20 +30,24 @@ Public Class MSNLoginButton
             f = New SolidBrush(c)
             b.Graphics.FillRectangle(f, OwnerRect.Left, OwnerRect.Top + 1, OwnerRect.Width - 1, OwnerRect.Height - 3)
             b.Graphics.FillRectangle(f, OwnerRect.Left + 1, OwnerRect.Top, OwnerRect.Width - 3, OwnerRect.Height - 1)
+            f.Dispose()
             c = MediaUtilities.FromRgb(7, 66, 131)
             f = New SolidBrush(c)
             b.Graphics.FillRectangle(f, OwnerRect.Left + 1, OwnerRect.Top + 2, OwnerRect.Width - 1, OwnerRect.Height - 3)
             b.Graphics.FillRectangle(f, OwnerRect.Left + 2, OwnerRect.Top + 1, OwnerRect.Width - 3, OwnerRect.Height - 1)
+            f.Dispose()
         ElseIf e = States.Disabled Then
             c = MediaUtilities.FromRgb(117, 120, 138)
             f = New SolidBrush(c)
             b.Graphics.FillRectangle(f, OwnerRect.Left, OwnerRect.Top + 1, OwnerRect.Width - 1, OwnerRect.Height - 3)
             b.Graphics.FillRectangle(f, OwnerRect.Left + 1, OwnerRect.Top, OwnerRect.Width - 3, OwnerRect.Height - 1)
+            f.Dispose()
         Else
             c = MediaUtilities.FromRgb(7, 66, 131)
             f = New SolidBrush(c)
             b.Graphics.FillRectangle(f, OwnerRect.Left, OwnerRect.Top + 1, OwnerRect.Width - 1, OwnerRect.Height - 3)
             b.Graphics.FillRectangle(f, OwnerRect.Left + 1, OwnerRect.Top, OwnerRect.Width - 3, OwnerRect.Height - 1)
+            f.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -53,8 +57,10 @@ Public Class MSNLoginButton
     Private Sub DrawDisabled(ByVal b As PaintEventArgs)
         Dim f As New SolidBrush(MediaUtilities.FromRgb(176, 178, 191))
         b.Graphics.FillRectangle(f, OwnerRect.Left + 1, OwnerRect.Top + 1, OwnerRect.Width - 3, OwnerRect.Height - 3)
+        f.Dispose()
         f = New SolidBrush(MediaUtilities.FromRgb(224, 226, 236))
         b.Graphics.FillRectangle(f, OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 5, OwnerRect.Height - 5)
+        f.Dispose()
         b.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(194, 197, 209)), CType(OwnerRect.Left + 2, Single), CType(OwnerRect.Top + OwnerRect.Height - 4, Single), CType(OwnerRect.Left + OwnerRect.Width - 3, Single), CType(OwnerRect.Top + OwnerRect.Height - 4, Single))
 
     End Sub
@@ -74,9 +80,11 @@ Public Class MSNLoginButton
         'Border/Glow
         Dim f As New SolidBrush(MediaUtilities.FromRgb(123, 140, 196))
         b.Graphics.FillRectangle(f, OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 3, OwnerRect.Height - 3)
+        f.Dispose()
         'White Background
         f = New SolidBrush(Color.White)
         b.Graphics.FillRectangle(f, OwnerRect.Left + 3, OwnerRect.Top + 3, OwnerRect.Width - 5, OwnerRect.Height - 5)
+        f.Dispose()
         defTop = Color.White
         defBottom = MediaUtilities.FromRgb(218, 225, 252)
         Dim startX, y, changeX As Single
@@ -90,6 +98,7 @@ Public Class MSNLoginButton
         l.InterpolationColors = cb
         l.GammaCorrection = True
         b.Graphics.FillRectangle(l, OwnerRect.Left + 5, OwnerRect.Top + 5, OwnerRect.Width - 10, OwnerRect.Height - 7)
+        l.Dispose()
         'Border
         b.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(186, 201, 245)), OwnerRect.Left + OwnerRect.Width - 3, OwnerRect.Top + 4, OwnerRect.Left + OwnerRect.Width - 3, OwnerRect.Top + OwnerRect.Height - 3)
         'Second to bottom line.
@@ -129,9 +138,11 @@ Public Class MSNLoginButton
         'Border/Glow
         Dim f As New SolidBrush(MediaUtilities.FromRgb(238, 163, 53))
         b.Graphics.FillRectangle(f, OwnerRect.Left + 1, OwnerRect.Top + 1, OwnerRect.Width - 3, OwnerRect.Height - 3)
+        f.Dispose()
         'White Background
         f = New SolidBrush(Color.White)
         b.Graphics.FillRectangle(f, OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 5, OwnerRect.Height - 5)
+        f.Dispose()
         defTop = Color.White
         defBottom = MediaUtilities.FromRgb(218, 225, 252)
         Dim startX, y, changeX As Single
@@ -147,6 +158,7 @@ Public Class MSNLoginButton
         l.InterpolationColors = cb
         l.GammaCorrection = True
         b.Graphics.FillRectangle(l, OwnerRect.Left + 4, OwnerRect.Top + 4, OwnerRect.Width - 10, OwnerRect.Height - 7)
+        l.Dispose()
         'Border
         b.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(186, 201, 245)), OwnerRect.Left + OwnerRect.Width - 4, OwnerRect.Top + 3, OwnerRect.Left + OwnerRect.Width - 4, OwnerRect.Top + OwnerRect.Height - 4)
         'Second to bottom line.
@@ -216,6 +228,7 @@ Public Class MSNLoginButton
             If HasTextFX Then
                 brush = New SolidBrush(Color.FromArgb(64, MediaUtilities.FromRgb(100, 127, 205)))
                 e.Graphics.DrawString(text, font, brush, New RectangleF(OwnerRect.Left + 4, OwnerRect.Top + 4, OwnerRect.Width - 5, OwnerRect.Height - 2), sf)
+                brush.Dispose()
             End If
             brush = New SolidBrush(MediaUtilities.FromRgb(100, 127, 205))
             e.Graphics.DrawString(text, font, brush, New RectangleF(OwnerRect.Left + 3, OwnerRect.Top + 3, OwnerRect.Width - 5, OwnerRect.Height - 2), sf)
@@ -226,6 +239,7 @@ Public Class MSNLoginButton
             If HasTextFX Then
                 brush = New SolidBrush(Color.FromArgb(64, MediaUtilities.FromRgb(100, 127, 205)))
                 e.Graphics.DrawString(text, font, brush, New RectangleF(OwnerRect.Left + 3, OwnerRect.Top + 3, OwnerRect.Width - 5, OwnerRect.Height - 2), sf)
+                brush.Dispose()
             End If
             brush = New SolidBrush(MediaUtilities.FromRgb(100, 127, 205))
             e.Graphics.DrawString(text, font, brush, New RectangleF(OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 5, OwnerRect.Height - 2), sf)
@@ -233,10 +247,13 @@ Public Class MSNLoginButton
             If HasTextFX Then
                 brush = New SolidBrush(Color.FromArgb(64, MediaUtilities.FromRgb(47, 74, 143)))
                 e.Graphics.DrawString(text, font, brush, New RectangleF(OwnerRect.Left + 3, OwnerRect.Top + 3, OwnerRect.Width - 5, OwnerRect.Height - 2), sf)
+                brush.Dispose()
             End If
             brush = New SolidBrush(MediaUtilities.FromRgb(47, 74, 143))
             e.Graphics.DrawString(text, font, brush, New RectangleF(OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 5, OwnerRect.Height - 2), sf)
         End If
+        brush.Dispose()
+        sf.Dispose()
 
     End Function
     ''' <summary>

@@ -44,12 +44,14 @@ Public Class LiquidChromeXP
         End If
         ' This layer starts at 0,0, not at ownerBounds.Left/Top.
         FillRoundRectangle(brush, 4, New Rectangle(0, 0, ownerBounds.Width, ownerBounds.Height), e)
+        brush.Dispose()
     End Sub
     Private Sub DrawGlassMac(e As System.Windows.Forms.PaintEventArgs)
         Dim brush As SolidBrush = New SolidBrush(MediaUtilities.FromRgb(245, 244, 234))
         ' This layer is offset by ownerBounds.Left/Top, while the other layers use fixed
         ' coordinates. The two agree only when the rectangle passed to New sits at 0,0.
         FillRoundRectangle(brush, 3, New Rectangle(ownerBounds.Left + 1, ownerBounds.Top + 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
+        brush.Dispose()
     End Sub
     Private Sub DrawGlassFocusMac(e As System.Windows.Forms.PaintEventArgs)
         Dim Colorz As ColorBlend = New ColorBlend
@@ -57,10 +59,13 @@ Public Class LiquidChromeXP
         ' Each later fill is smaller or inset, leaving a one-pixel band of the fill before it as a
         ' ring.
         FillRoundRectangle(brush, 3, New Rectangle(1, 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
+        brush.Dispose()
         brush = New SolidBrush(MediaUtilities.FromRgb(0, 122, 204))
         FillRoundRectangle(brush, 3, New Rectangle(2, 2, ownerBounds.Width - 3, ownerBounds.Height - 3), e)
+        brush.Dispose()
         brush = New SolidBrush(MediaUtilities.FromRgb(0, 153, 255))
         FillRoundRectangle(brush, 2, New Rectangle(2, 2, ownerBounds.Width - 4, ownerBounds.Height - 4), e)
+        brush.Dispose()
         Dim _SysFaceColour = MediaUtilities.FromRgb(238, 240, 241)
         Dim _SysShadowColour = MediaUtilities.FromRgb(206, 209, 214)
         Dim _ThreeDHilightColour = Color.White
@@ -73,13 +78,16 @@ Public Class LiquidChromeXP
         _Gradient.InterpolationColors = Colorz
         _Gradient.GammaCorrection = True
         FillRoundRectangle(_Gradient, 1, New Rectangle(3, 3, ownerBounds.Width - 6, ownerBounds.Height - 6), e)
+        _Gradient.Dispose()
     End Sub
     Private Sub DrawGlassBorder(e As System.Windows.Forms.PaintEventArgs)
         Dim Colorz As ColorBlend = New ColorBlend
         Dim brush As SolidBrush = New SolidBrush(Color.White)
         FillRoundRectangle(brush, 3, New Rectangle(1, 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
+        brush.Dispose()
         brush = New SolidBrush(MediaUtilities.FromRgb(185, 185, 185))
         FillRoundRectangle(brush, 3, New Rectangle(2, 2, ownerBounds.Width - 3, ownerBounds.Height - 3), e)
+        brush.Dispose()
         Dim _SysFaceColour = MediaUtilities.FromRgb(238, 240, 241)
         Dim _SysShadowColour = MediaUtilities.FromRgb(206, 209, 214)
         Dim _ThreeDHilightColour = Color.White
@@ -91,27 +99,34 @@ Public Class LiquidChromeXP
         _Gradient.InterpolationColors = Colorz
         _Gradient.GammaCorrection = True
         FillRoundRectangle(_Gradient, 2, New Rectangle(2, 2, ownerBounds.Width - 4, ownerBounds.Height - 4), e)
+        _Gradient.Dispose()
     End Sub
     Private Sub DrawGlassHot(e As System.Windows.Forms.PaintEventArgs)
         Dim brush As SolidBrush = New SolidBrush(MediaUtilities.FromRgb(&H89, &H8D, &H92))
         FillRoundRectangle(brush, 3, New Rectangle(1, 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
+        brush.Dispose()
         brush = New SolidBrush(MediaUtilities.FromRgb(&HFF, &HFF, &HFF))
         FillRoundRectangle(brush, 3, New Rectangle(2, 2, ownerBounds.Width - 3, ownerBounds.Height - 3), e)
+        brush.Dispose()
         Dim _SysFaceColour = MediaUtilities.FromRgb(170, 175, 185)
         Dim _SysShadowColour = MediaUtilities.FromRgb(230, 232, 234)
         ' This is a plain two-colour fade with no blend.
         Dim _Gradient = New LinearGradientBrush(New Point(0, 1), New Point(0, ownerBounds.Height - 1), _SysFaceColour, _SysShadowColour)
         _Gradient.GammaCorrection = True
         FillRoundRectangle(_Gradient, 1, New Rectangle(2, 2, ownerBounds.Width - 4, ownerBounds.Height - 4), e)
+        _Gradient.Dispose()
     End Sub
     Private Sub DrawGlassPressed(e As System.Windows.Forms.PaintEventArgs)
         Dim Colorz As ColorBlend = New ColorBlend
         Dim brush As SolidBrush = New SolidBrush(MediaUtilities.FromRgb(&HFF, &HD6, &H99))
         FillRoundRectangle(brush, 3, New Rectangle(1, 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
+        brush.Dispose()
         brush = New SolidBrush(MediaUtilities.FromRgb(&HCC, &H7A, 0))
         FillRoundRectangle(brush, 3, New Rectangle(2, 2, ownerBounds.Width - 3, ownerBounds.Height - 3), e)
+        brush.Dispose()
         brush = New SolidBrush(MediaUtilities.FromRgb(&HFF, &H99, 0))
         FillRoundRectangle(brush, 2, New Rectangle(2, 2, ownerBounds.Width - 4, ownerBounds.Height - 4), e)
+        brush.Dispose()
         Dim _SysFaceColour = MediaUtilities.FromRgb(243, 244, 245)
         Dim _SysShadowColour = MediaUtilities.FromRgb(218, 221, 224)
         Dim _ThreeDHilightColour = Color.White
@@ -121,6 +136,7 @@ Public Class LiquidChromeXP
         _Gradient.InterpolationColors = Colorz
         _Gradient.GammaCorrection = True
         FillRoundRectangle(_Gradient, 1, New Rectangle(3, 3, ownerBounds.Width - 6, ownerBounds.Height - 6), e)
+        _Gradient.Dispose()
     End Sub
 
     ''' <summary>
@@ -161,6 +177,7 @@ Public Class LiquidChromeXP
                 ' A half-transparent white copy one pixel down-right is drawn first, so the
                 ' caption paints over it as a glow.
                 e.Graphics.DrawString(text, font, brush, New RectangleF(3, 3, ownerBounds.Width - 2, ownerBounds.Height - 2), stringFormat)
+                brush.Dispose()
             End If
             brush = New SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, brush, New RectangleF(2, 2, ownerBounds.Width - 2, ownerBounds.Height - 2), stringFormat)
@@ -172,11 +189,14 @@ Public Class LiquidChromeXP
             If textEffects Then
                 brush = New SolidBrush(Color.FromArgb(128, Color.White))
                 e.Graphics.DrawString(text, font, brush, New RectangleF(2, 2, ownerBounds.Width - 2, ownerBounds.Height - 2), stringFormat)
+                brush.Dispose()
             End If
             brush = New SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, brush, New RectangleF(1, 1, ownerBounds.Width - 2, ownerBounds.Height - 2), stringFormat)
 
         End If
+        brush.Dispose()
+        stringFormat.Dispose()
     End Sub
     ''' <summary>
     ''' Image must not be Nothing. An image larger than the control gets a negative offset and is

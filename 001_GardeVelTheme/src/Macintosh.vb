@@ -34,6 +34,7 @@ Public Class Macintosh
     Private Sub D3F(ByVal b As PaintEventArgs)
         Dim u As New SolidBrush(MediaUtilities.FuseColor(Color.Black, MediaUtilities.SoftLightBlend(Color_P, Color.Black, 100), 50))
         DrawFilled(u, New Rectangle(OwnerRect.Left, OwnerRect.Top, OwnerRect.Width, OwnerRect.Height), b)
+        u.Dispose()
     End Sub
     ''' <summary>
     ''' Pressed face. Each fill starts at the same top-left corner and ends a pixel shorter than
@@ -46,12 +47,16 @@ Public Class Macintosh
         Dim e As Color
         Dim u As New SolidBrush(MediaUtilities.SoftLightBlend(p, Color.Black, 75)) 'Dark edge
         DrawFilled(u, New Rectangle(OwnerRect.Left + 1, OwnerRect.Top + 1, OwnerRect.Width - 2, OwnerRect.Height - 2), b)
+        u.Dispose()
         u = New SolidBrush(p)
         DrawFilled(u, New Rectangle(OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 3, OwnerRect.Height - 3), b)
+        u.Dispose()
         u = New SolidBrush(MediaUtilities.FuseColor(Color.White, p, 15))
         DrawFilled(u, New Rectangle(OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 4, OwnerRect.Height - 4), b)
+        u.Dispose()
         u = New SolidBrush(p)
         DrawFilled(u, New Rectangle(OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 5, OwnerRect.Height - 5), b)
+        u.Dispose()
         e = MediaUtilities.SoftLightBlend(p, Color.Black, 25) 'The dark base edge
         b.Graphics.DrawLine(New Pen(e), OwnerRect.Left + 2, OwnerRect.Top + 3, OwnerRect.Left + 2, OwnerRect.Top + OwnerRect.Height - 2)
         b.Graphics.DrawLine(New Pen(e), OwnerRect.Left + 3, OwnerRect.Top + 2, OwnerRect.Left + OwnerRect.Width - 2, OwnerRect.Top + 2)
@@ -66,12 +71,16 @@ Public Class Macintosh
         Dim e As Color
         Dim u As New SolidBrush(MediaUtilities.FuseColor(Color.Black, MediaUtilities.SoftLightBlend(Color_P, Color.Black, 100), 30)) 'The dark base edge
         DrawFilled(u, New Rectangle(OwnerRect.Left + 1, OwnerRect.Top + 1, OwnerRect.Width - 2, OwnerRect.Height - 2), b)
+        u.Dispose()
         u = New SolidBrush(Color_P)
         DrawFilled(u, New Rectangle(OwnerRect.Left + 1, OwnerRect.Top + 1, OwnerRect.Width - 3, OwnerRect.Height - 3), b)
+        u.Dispose()
         u = New SolidBrush(Color.White)
         DrawFilled(u, New Rectangle(OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 4, OwnerRect.Height - 4), b)
+        u.Dispose()
         u = New SolidBrush(Color_P)
         DrawFilled(u, New Rectangle(OwnerRect.Left + 3, OwnerRect.Top + 3, OwnerRect.Width - 5, OwnerRect.Height - 5), b)
+        u.Dispose()
         e = MediaUtilities.SoftLightBlend(Color_P, Color.Black, 50) 'The dark base edge
         b.Graphics.DrawLine(New Pen(e), OwnerRect.Left + 1, OwnerRect.Top + OwnerRect.Height - 3, OwnerRect.Left + OwnerRect.Width - 4, OwnerRect.Top + OwnerRect.Height - 3)
         b.Graphics.DrawLine(New Pen(e), OwnerRect.Left + OwnerRect.Width - 3, OwnerRect.Top + 1, OwnerRect.Left + OwnerRect.Width - 3, OwnerRect.Top + OwnerRect.Height - 4)
@@ -112,6 +121,7 @@ Public Class Macintosh
             If HasTextFX Then
                 brush = New SolidBrush(Color.FromArgb(128, Color.White))
                 e.Graphics.DrawString(text, font, brush, New RectangleF(3, 3, OwnerRect.Width - 2, OwnerRect.Height - 2), sf)
+                brush.Dispose()
             End If
             ' Pressed text sits one pixel further down and right than in the normal states,
             ' following the pressed face.
@@ -122,16 +132,20 @@ Public Class Macintosh
             ' places it two pixels from the grey text instead of one.
             brush = New SolidBrush(Color.FromArgb(128, Color.White))
             e.Graphics.DrawString(text, font, brush, New RectangleF(3, 3, OwnerRect.Width - 2, OwnerRect.Height - 2), sf)
+            brush.Dispose()
             brush = New SolidBrush(Color.FromKnownColor(KnownColor.GrayText))
             e.Graphics.DrawString(text, font, brush, New RectangleF(1, 1, OwnerRect.Width - 2, OwnerRect.Height - 2), sf)
         Else
             If HasTextFX Then
                 brush = New SolidBrush(Color.FromArgb(128, Color.White))
                 e.Graphics.DrawString(text, font, brush, New RectangleF(2, 2, OwnerRect.Width - 2, OwnerRect.Height - 2), sf)
+                brush.Dispose()
             End If
             brush = New SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, brush, New RectangleF(1, 1, OwnerRect.Width - 2, OwnerRect.Height - 2), sf)
         End If
+        brush.Dispose()
+        sf.Dispose()
     End Sub
     ''' <summary>
     ''' Places the image 5 pixels in from the chosen edges, measured from the paint origin. On a

@@ -31,11 +31,13 @@ Public Class Office2003
         Dim CBT As New Drawing2D.LinearGradientBrush(New Point(0, Area.Top), New Point(0, Area.Top + Area.Height), Big, Base)
         CBT.InterpolationColors = CBTL
         e.Graphics.FillRectangle(CBT, Area.Left, Area.Top, Area.Width, Area.Height)
+        CBT.Dispose()
         Dim DotPen As Pen = New Pen(Color.FromArgb(128, Color.Black))
         DotPen.DashStyle = Drawing2D.DashStyle.Dot
         ' The rectangle starts 3 pixels in and is 7 narrower, so it ends 3 pixels inside the last
         ' column. For a width of 75 it spans x 3 to 71, and the last column is 74.
         e.Graphics.DrawRectangle(DotPen, Area.Left + 3, Area.Top + 3, Area.Width - 7, Area.Height - 7)
+        DotPen.Dispose()
         ' Light top and left lines with dark bottom and right lines give a raised edge. The -1
         ' keeps the dark lines on the last pixel row and column.
         e.Graphics.DrawLine(New Pen(Color.FromArgb(64, Color.White)), Area.Left, Area.Top, Area.Left + Area.Width, Area.Top)
@@ -55,16 +57,19 @@ Public Class Office2003
         Top = MediaUtilities.OverlayBlend(Big, Color.White, 25)
         Dim CBT As New Drawing2D.LinearGradientBrush(New Point(0, Area.Top), New Point(0, Area.Top + Area.Height), Bottom, Top)
         e.Graphics.FillRectangle(CBT, Area.Left, Area.Top, Area.Width, Area.Height)
+        CBT.Dispose()
         Dim BorderPen As Pen
         BorderPen = New Pen(MediaUtilities.MixColors(Color.Black, MediaUtilities.OverlayBlend(BaseColor, Color.Black, 75), 50))
         ' DrawRectangle covers one pixel more than its size, so Width - 1 keeps the border inside
         ' Area. With a width of 75 it covers columns 0 to 74.
         e.Graphics.DrawRectangle(BorderPen, Area.Left, Area.Top, Area.Width - 1, Area.Height - 1)
+        BorderPen.Dispose()
         ' Focus is only current after DrawTheme has set it.
         If Focus = True Then
             Dim DotPen As Pen = New Pen(Color.FromArgb(128, Color.Black))
             DotPen.DashStyle = Drawing2D.DashStyle.Dot
             e.Graphics.DrawRectangle(DotPen, Area.Left + 3, Area.Top + 3, Area.Width - 7, Area.Height - 7)
+            DotPen.Dispose()
         End If
     End Sub
 
@@ -77,13 +82,16 @@ Public Class Office2003
         Top = MediaUtilities.OverlayBlend(Up, Color.Black, 15)
         Dim CBT As New Drawing2D.LinearGradientBrush(New Point(0, Area.Top), New Point(0, Area.Top + Area.Height), Bottom, Top)
         e.Graphics.FillRectangle(CBT, Area.Left, Area.Top, Area.Width, Area.Height)
+        CBT.Dispose()
         Dim BorderPen As Pen
         BorderPen = New Pen(MediaUtilities.MixColors(Color.Black, MediaUtilities.OverlayBlend(BaseColor, Color.Black, 75), 50))
         e.Graphics.DrawRectangle(BorderPen, Area.Left, Area.Top, Area.Width - 1, Area.Height - 1)
+        BorderPen.Dispose()
         If Focus = True Then
             Dim DotPen As Pen = New Pen(Color.FromArgb(128, Color.Black))
             DotPen.DashStyle = Drawing2D.DashStyle.Dot
             e.Graphics.DrawRectangle(DotPen, Area.Left + 3, Area.Top + 3, Area.Width - 7, Area.Height - 7)
+            DotPen.Dispose()
         End If
     End Sub
 
@@ -98,6 +106,7 @@ Public Class Office2003
         Dim CBT As New Drawing2D.LinearGradientBrush(New Point(0, Area.Top), New Point(0, Area.Top + Area.Height), Big, Base)
         CBT.InterpolationColors = CBTL
         e.Graphics.FillRectangle(CBT, Area.Left, Area.Top, Area.Width, Area.Height)
+        CBT.Dispose()
         e.Graphics.DrawLine(New Pen(Color.FromArgb(89, Color.White)), Area.Left, Area.Top, Area.Left + Area.Width, Area.Top)
         e.Graphics.DrawLine(New Pen(Color.FromArgb(89, Color.White)), Area.Left, Area.Top, Area.Left, Area.Top + Area.Height)
         e.Graphics.DrawLine(New Pen(Color.FromArgb(26, Color.Black)), Area.Left, Area.Top + Area.Height - 1, Area.Left + Area.Width, Area.Top + Area.Height - 1)
@@ -145,6 +154,7 @@ Public Class Office2003
             If TextShadow = True Then
                 b = New SolidBrush(Color.FromArgb(38, Color.Black))
                 e.Graphics.DrawString(text, font, b, New RectangleF(3, 3, Area.Width - 2, Area.Height - 2), tf)
+                b.Dispose()
             End If
 
             b = New SolidBrush(forecolor)
@@ -158,11 +168,14 @@ Public Class Office2003
             If TextShadow = True Then
                 b = New SolidBrush(Color.FromArgb(38, Color.Black))
                 e.Graphics.DrawString(text, font, b, New RectangleF(2, 2, Area.Width - 2, Area.Height - 2), tf)
+                b.Dispose()
             End If
 
             b = New SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, b, New RectangleF(1, 1, Area.Width - 2, Area.Height - 2), tf)
         End If
+        b.Dispose()
+        tf.Dispose()
     End Sub
 
     ''' <summary>

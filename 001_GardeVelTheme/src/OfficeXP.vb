@@ -21,6 +21,7 @@ Public Class OfficeXP
         Dim DotPen As Pen = New Pen(Color.FromArgb(128, Color.Black))
         DotPen.DashStyle = Drawing2D.DashStyle.Dot
         e.Graphics.DrawRectangle(DotPen, Area.Left + 3, Area.Top + 3, Area.Width - 7, Area.Height - 7)
+        DotPen.Dispose()
     End Sub
 
     ''' <summary>
@@ -30,29 +31,35 @@ Public Class OfficeXP
     Private Sub DrawDown(ByVal e As PaintEventArgs)
         Dim CBTS As New SolidBrush(BaseColor)
         e.Graphics.FillRectangle(CBTS, Area.Left, Area.Top, Area.Width, Area.Height)
+        CBTS.Dispose()
 
         Dim Clr As Color = MediaUtilities.OverlayBlend(MediaUtilities.MixColors(Color.White, BaseColor, 75), Color.Black, 50)
         CBTS = New SolidBrush(Clr)
         e.Graphics.FillRectangle(CBTS, Area.Left + 1, Area.Top + 1, Area.Width - 2, Area.Height - 2)
+        CBTS.Dispose()
         If Focus = True Then
             Dim DotPen As Pen = New Pen(Color.FromArgb(128, Color.Black))
             DotPen.DashStyle = Drawing2D.DashStyle.Dot
             e.Graphics.DrawRectangle(DotPen, Area.Left + 3, Area.Top + 3, Area.Width - 7, Area.Height - 7)
+            DotPen.Dispose()
         End If
     End Sub
 
     Private Sub DrawHot(ByVal e As PaintEventArgs)
         Dim CBTS As New SolidBrush(BaseColor)
         e.Graphics.FillRectangle(CBTS, Area.Left, Area.Top, Area.Width, Area.Height)
+        CBTS.Dispose()
 
         ' White at alpha 191 over the base fill gives a pale tint of BaseColor inside the
         ' one-pixel border.
         CBTS = New SolidBrush(Color.FromArgb(191, Color.White))
         e.Graphics.FillRectangle(CBTS, Area.Left + 1, Area.Top + 1, Area.Width - 2, Area.Height - 2)
+        CBTS.Dispose()
         If Focus = True Then
             Dim DotPen As Pen = New Pen(Color.FromArgb(128, Color.Black))
             DotPen.DashStyle = Drawing2D.DashStyle.Dot
             e.Graphics.DrawRectangle(DotPen, Area.Left + 3, Area.Top + 3, Area.Width - 7, Area.Height - 7)
+            DotPen.Dispose()
         End If
     End Sub
 
@@ -92,6 +99,7 @@ Public Class OfficeXP
             If TextShadow = True Then
                 b = New SolidBrush(Color.FromArgb(38, Color.Black))
                 e.Graphics.DrawString(text, font, b, New RectangleF(3, 3, Area.Width - 2, Area.Height - 2), tf)
+                b.Dispose()
             End If
 
             b = New SolidBrush(forecolor)
@@ -105,11 +113,14 @@ Public Class OfficeXP
             If TextShadow = True Then
                 b = New SolidBrush(Color.FromArgb(38, Color.Black))
                 e.Graphics.DrawString(text, font, b, New RectangleF(2, 2, Area.Width - 2, Area.Height - 2), tf)
+                b.Dispose()
             End If
 
             b = New SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, b, New RectangleF(1, 1, Area.Width - 2, Area.Height - 2), tf)
         End If
+        b.Dispose()
+        tf.Dispose()
     End Sub
 
     ''' <summary>

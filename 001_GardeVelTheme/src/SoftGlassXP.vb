@@ -60,6 +60,7 @@ Public Class SoftGlassXP
         ' This is the outermost layer, with a larger radius of 4. The state layers drawn after it
         ' are inset by 1 or 2 pixels, so this shows as the outline.
         Pillbox(b, 4, New Rectangle(0, 0, cbound.Width, cbound.Height), g)
+        b.Dispose()
     End Sub
 
 
@@ -68,6 +69,7 @@ Public Class SoftGlassXP
         ' This layer is inset from cbound's Left and Top, not from 0,0 like the other state
         ' layers.
         Pillbox(b, 3, New Rectangle(cbound.Left + 1, cbound.Top + 1, cbound.Width - 2, cbound.Height - 2), g)
+        b.Dispose()
     End Sub
 
 
@@ -76,9 +78,11 @@ Public Class SoftGlassXP
         ' The three fills are layered border, then body, then gradient. Each one is inset further
         ' and paints over the last, so only a rim of the earlier fill stays visible.
         Pillbox(border, 3, New Rectangle(1, 1, cbound.Width - 2, cbound.Height - 2), g)
+        border.Dispose()
 
         Dim body As Brush = New SolidBrush(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.White, 60), Color.Black, 60))
         Pillbox(body, 3, New Rectangle(2, 2, cbound.Width - 3, cbound.Height - 3), g)
+        body.Dispose()
 
         Dim c1 As Color = MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.Black, 60), Color.White, 100)
         Dim c2 As Color = MediaUtilities.SoftLightBlend(tcolor, MediaUtilities.FromRgb(52, 52, 52), 60)
@@ -95,6 +99,7 @@ Public Class SoftGlassXP
         b.GammaCorrection = True
 
         Pillbox(b, 2, New Rectangle(2, 2, cbound.Width - 4, cbound.Height - 4), g)
+        b.Dispose()
     End Sub
 
 
@@ -103,9 +108,11 @@ Public Class SoftGlassXP
         ' middle stop, so the face looks sunken.
         Dim border As Brush = New SolidBrush(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.White, 40), Color.Black, 100), Color.Black, 50))
         Pillbox(border, 3, New Rectangle(1, 1, cbound.Width - 2, cbound.Height - 2), g)
+        border.Dispose()
 
         Dim body As Brush = New SolidBrush(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.Black, 60), Color.White, 100))
         Pillbox(body, 3, New Rectangle(2, 2, cbound.Width - 3, cbound.Height - 3), g)
+        body.Dispose()
 
         Dim c1 As Color = MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.White, 40), Color.Black, 100)
         Dim c2 As Color = MediaUtilities.SoftLightBlend(tcolor, MediaUtilities.FromRgb(203, 203, 203), 60)
@@ -119,6 +126,7 @@ Public Class SoftGlassXP
         b.GammaCorrection = True
 
         Pillbox(b, 2, New Rectangle(2, 2, cbound.Width - 4, cbound.Height - 4), g)
+        b.Dispose()
     End Sub
 
 
@@ -126,9 +134,11 @@ Public Class SoftGlassXP
         ' The hover look uses the Normal recipe, but tcolor is first softened toward white at 50.
         Dim border As Brush = New SolidBrush(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.White, 50), Color.Black, 60), Color.White, 100), Color.White, 60))
         Pillbox(border, 3, New Rectangle(1, 1, cbound.Width - 2, cbound.Height - 2), g)
+        border.Dispose()
 
         Dim body As Brush = New SolidBrush(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.White, 50), Color.White, 60), Color.Black, 60))
         Pillbox(body, 3, New Rectangle(2, 2, cbound.Width - 3, cbound.Height - 3), g)
+        body.Dispose()
 
         Dim c1 As Color = MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.White, 50), Color.Black, 60), Color.White, 100)
         Dim c2 As Color = MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.White, 50), MediaUtilities.FromRgb(52, 52, 52), 60)
@@ -142,6 +152,7 @@ Public Class SoftGlassXP
         b.GammaCorrection = True
 
         Pillbox(b, 2, New Rectangle(2, 2, cbound.Width - 4, cbound.Height - 4), g)
+        b.Dispose()
     End Sub
 
 
@@ -149,9 +160,11 @@ Public Class SoftGlassXP
         ' Focused uses exactly these colours and insets.
         Dim border As Brush = New SolidBrush(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.Black, 60), Color.White, 100), Color.White, 60))
         Pillbox(border, 3, New Rectangle(1, 1, cbound.Width - 2, cbound.Height - 2), g)
+        border.Dispose()
 
         Dim body As Brush = New SolidBrush(MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.White, 60), Color.Black, 60))
         Pillbox(body, 3, New Rectangle(2, 2, cbound.Width - 3, cbound.Height - 3), g)
+        body.Dispose()
 
         Dim c1 As Color = MediaUtilities.SoftLightBlend(MediaUtilities.SoftLightBlend(tcolor, Color.Black, 60), Color.White, 100)
         Dim c2 As Color = MediaUtilities.SoftLightBlend(tcolor, MediaUtilities.FromRgb(52, 52, 52), 60)
@@ -165,6 +178,7 @@ Public Class SoftGlassXP
         b.GammaCorrection = True
 
         Pillbox(b, 2, New Rectangle(2, 2, cbound.Width - 4, cbound.Height - 4), g) ' BodyG
+        b.Dispose()
     End Sub
 
     Public Sub DrawTheme(ByVal e As PaintEventArgs, ByVal state As States, ByVal tcolor As Color, ByVal TextFx As Boolean)
@@ -207,6 +221,7 @@ Public Class SoftGlassXP
                 ' The alpha of 76 gives a black shadow at roughly 30% opacity.
                 b = New System.Drawing.SolidBrush(Color.FromArgb(76, Color.Black))
                 e.Graphics.DrawString(text, font, b, New System.Drawing.RectangleF(3, 3, cbound.Width - 2, cbound.Height - 2), sf)
+                b.Dispose()
             End If
 
             b = New System.Drawing.SolidBrush(forecolor)
@@ -220,11 +235,14 @@ Public Class SoftGlassXP
             If Me.TextFx Then
                 b = New System.Drawing.SolidBrush(Color.FromArgb(76, Color.Black))
                 e.Graphics.DrawString(text, font, b, New System.Drawing.RectangleF(2, 2, cbound.Width - 2, cbound.Height - 2), sf)
+                b.Dispose()
             End If
 
             b = New System.Drawing.SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, b, New System.Drawing.RectangleF(1, 1, cbound.Width - 2, cbound.Height - 2), sf)
         End If
+        b.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>

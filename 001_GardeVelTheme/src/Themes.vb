@@ -59,10 +59,12 @@ Public Class Aqua
         ' inset, so only a 1 px ring of this fill stays visible. DrawTheme must call this before
         ' any face.
         FillCirc(n, New Rectangle(0, 0, Dimension.Width, Dimension.Height), b)
+        n.Dispose()
     End Sub
     Private Sub Draw_Disabled(ByVal b As PaintEventArgs)
         Dim mainbrush As New System.Drawing.SolidBrush(MediaUtilities.FromRgb(245, 244, 234))
         FillCirc(mainbrush, New Rectangle(Dimension.Left + 1, Dimension.Top + 1, Dimension.Width - 2, Dimension.Height - 2), b)
+        mainbrush.Dispose()
     End Sub
     Private Sub Draw_Focused(ByVal b As PaintEventArgs)
         ' The focused face is identical to the normal face.
@@ -79,6 +81,7 @@ Public Class Aqua
         ' are the darker mix, with MainColor in the middle.
         bck.InterpolationColors = bl
         FillCirc(bck, New Rectangle(Dimension.Left + 1, Dimension.Top + 1, Dimension.Width - 2, Dimension.Height - 2), b)
+        bck.Dispose()
     End Sub
 
     Private Sub Draw_Hover(ByVal b As PaintEventArgs)
@@ -96,6 +99,7 @@ Public Class Aqua
         Dim bck As New Drawing2D.LinearGradientBrush(New Point(Dimension.Left + 1, Dimension.Top), New Point(Dimension.Left + 1, Dimension.Top + Dimension.Height - 1), flat2, flat6)
         bck.InterpolationColors = blend
         FillCirc(bck, New Rectangle(Dimension.Left + 1, Dimension.Top + 1, Dimension.Width - 2, Dimension.Height - 2), b)
+        bck.Dispose()
         ' Mask
         flat3 = Drawing.Color.White
         blend.Colors = New Drawing.Color() {flat3, flat4, flat5, flat6}
@@ -105,6 +109,7 @@ Public Class Aqua
         ' Same gloss pass as DrawNormal, inset 4 px with a white top stop, laid over the hover
         ' base.
         FillCirc(bck, New Rectangle(Dimension.Left + 4, Dimension.Top + 4, Dimension.Width - 8, Dimension.Height - 8), b)
+        bck.Dispose()
     End Sub
 
     Private Sub DrawNormal(ByVal b As PaintEventArgs)
@@ -119,6 +124,7 @@ Public Class Aqua
         Dim bck As New Drawing2D.LinearGradientBrush(New Point(Dimension.Left + 1, Dimension.Top), New Point(Dimension.Left + 1, Dimension.Top + Dimension.Height - 1), flat1, flat5)
         bck.InterpolationColors = blend
         FillCirc(bck, New Rectangle(Dimension.Left + 1, Dimension.Top + 1, Dimension.Width - 2, Dimension.Height - 2), b)
+        bck.Dispose()
         ' glow
         flat2 = Color.White
         blend.Colors = New System.Drawing.Color() {flat2, flat3, flat4, flat5}
@@ -128,6 +134,7 @@ Public Class Aqua
         ' The second pass is inset 4 px against the face's 1 px. This leaves a 3 px rim of the
         ' first gradient around the gloss. Its top stop is white instead of flat2.
         FillCirc(bck, New Rectangle(Dimension.Left + 4, Dimension.Top + 4, Dimension.Width - 8, Dimension.Height - 8), b)
+        bck.Dispose()
     End Sub
 
     Public Sub DrawTheme(e As Windows.Forms.PaintEventArgs, state As States, ByVal textfx As Boolean, ByVal themecolor As Color)
@@ -167,6 +174,7 @@ Public Class Aqua
                 ' about 35 % black. On MouseDown both layers shift one more pixel, so the caption
                 ' looks pressed in.
                 e.Graphics.DrawString(text, font, b, New RectangleF(3, 3, Dimension.Width - 2, Dimension.Height - 2), strngFormat)
+                b.Dispose()
             End If
             b = New SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, b, New RectangleF(2, 2, Dimension.Width - 2, Dimension.Height - 2), strngFormat)
@@ -180,12 +188,15 @@ Public Class Aqua
             If T_fx Then
                 b = New SolidBrush(Drawing.Color.FromArgb(89, Drawing.Color.Black))
                 e.Graphics.DrawString(text, font, b, New RectangleF(2, 2, Dimension.Width - 2, Dimension.Height - 2), strngFormat)
+                b.Dispose()
             End If
             b = New SolidBrush(forecolor)
             ' The text box is placed from the paint origin, not from Dimension.Left and
             ' Dimension.Top. Text longer than the box ends in an ellipsis.
             e.Graphics.DrawString(text, font, b, New RectangleF(1, 1, Dimension.Width - 2, Dimension.Height - 2), strngFormat)
         End If
+        b.Dispose()
+        strngFormat.Dispose()
     End Sub
     Public Sub DrawImage(ByVal e As PaintEventArgs, Image As Drawing.Image, ImageAlign As ContentAlignment)
         Dim imgWidth, imgHeight As Integer
@@ -248,6 +259,7 @@ Public Class Hover3D
         ' DrawRectangle covers Width + 1 pixels, so Width - 7 from an offset of 3 leaves a 3 px
         ' gap on every side. For a 100 px wide button, the dots run from x 3 to x 96.
         b.Graphics.DrawRectangle(sp, Dimension.Left + 3, Dimension.Top + 3, Dimension.Width - 7, Dimension.Height - 7)
+        sp.Dispose()
         ' highlight
         b.Graphics.DrawLine(New Pen(Color.FromArgb(64, Color.White)), Dimension.Left, Dimension.Top, Dimension.Left + Dimension.Width, Dimension.Top)
         b.Graphics.DrawLine(New Pen(Color.FromArgb(64, Color.White)), Dimension.Left, Dimension.Top, Dimension.Left, Dimension.Top + Dimension.Height)
@@ -268,6 +280,7 @@ Public Class Hover3D
             Dim sp As New Pen(Color.FromArgb(128, Color.Black))
             sp.DashStyle = Drawing2D.DashStyle.Dot
             b.Graphics.DrawRectangle(sp, Dimension.Left + 3, Dimension.Top + 3, Dimension.Width - 7, Dimension.Height - 7)
+            sp.Dispose()
         End If
     End Sub
     Private Sub Draw_Hover(ByVal b As PaintEventArgs)
@@ -277,6 +290,7 @@ Public Class Hover3D
             Dim sp As New Pen(Color.FromArgb(128, Color.Black))
             sp.DashStyle = Drawing2D.DashStyle.Dot
             b.Graphics.DrawRectangle(sp, Dimension.Left + 3, Dimension.Top + 3, Dimension.Width - 7, Dimension.Height - 7)
+            sp.Dispose()
         End If
         ' highlight
         b.Graphics.DrawLine(New Pen(Drawing.Color.FromArgb(191, Drawing.Color.White)), Dimension.Left, Dimension.Top, Dimension.Left + Dimension.Width, Dimension.Top)
@@ -313,6 +327,7 @@ Public Class Hover3D
                 ' Alpha 38 is about 15 % black, lighter than the Aqua shadow.
                 b = New SolidBrush(Drawing.Color.FromArgb(38, Drawing.Color.Black))
                 e.Graphics.DrawString(text, font, b, New RectangleF(3, 3, Dimension.Width - 2, Dimension.Height - 2), strngFormat)
+                b.Dispose()
             End If
             b = New SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, b, New RectangleF(2, 2, Dimension.Width - 2, Dimension.Height - 2), strngFormat)
@@ -325,10 +340,13 @@ Public Class Hover3D
             If t_fx Then
                 b = New SolidBrush(Drawing.Color.FromArgb(38, Drawing.Color.Black))
                 e.Graphics.DrawString(text, font, b, New RectangleF(2, 2, Dimension.Width - 2, Dimension.Height - 2), strngFormat)
+                b.Dispose()
             End If
             b = New SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, b, New RectangleF(1, 1, Dimension.Width - 2, Dimension.Height - 2), strngFormat)
         End If
+        b.Dispose()
+        strngFormat.Dispose()
     End Sub
     Public Sub DrawImage(ByVal e As PaintEventArgs, Image As Drawing.Image, ImageAlign As ContentAlignment)
         Dim imgWidth, imgHeight As Integer

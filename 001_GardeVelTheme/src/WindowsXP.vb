@@ -53,11 +53,13 @@ Public Class WindowsXP
         End If
 
         DrawRoundRectangle(b, 2, New Rectangle(ownerBounds.Left, ownerBounds.Top, ownerBounds.Width, ownerBounds.Height), e)
+        b.Dispose()
     End Sub
 
     Private Sub DrawSubtract(ByVal e As PaintEventArgs)
         Dim b As Brush = New SolidBrush(MediaUtilities.FromRgb(245, 244, 234))
         DrawRoundRectangle(b, 1, New Rectangle(ownerBounds.Left + 1, ownerBounds.Top + 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
+        b.Dispose()
     End Sub
 
     Private Sub DrawButtonFocused(ByVal e As PaintEventArgs)
@@ -71,6 +73,7 @@ Public Class WindowsXP
         ' pixels, so the ring shows as a two-pixel frame with a highlight line on top and a shadow
         ' line on the bottom.
         DrawRoundRectangle(buttonGradient, 1, New Rectangle(ownerBounds.Left + 1, ownerBounds.Top + 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
+        buttonGradient.Dispose()
         e.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(206, 231, 255)), 2, 1, ownerBounds.Width - 3, 1)
         e.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(105, 130, 238)), 2, ownerBounds.Height - 2, ownerBounds.Width - 3, ownerBounds.Height - 2)
         StartColor = MediaUtilities.FromRgb(255, 255, 255)
@@ -85,6 +88,7 @@ Public Class WindowsXP
         buttonGradient.InterpolationColors = ColorBlend
         buttonGradient.GammaCorrection = True
         e.Graphics.FillRectangle(buttonGradient, ownerBounds.Left + 3, ownerBounds.Top + 3, ownerBounds.Width - 6, ownerBounds.Height - 6)
+        buttonGradient.Dispose()
 
     End Sub
 
@@ -103,6 +107,7 @@ Public Class WindowsXP
         buttonGradient.InterpolationColors = ColorBlend
         buttonGradient.GammaCorrection = True
         DrawRoundRectangle(buttonGradient, 1, New Rectangle(ownerBounds.Left + 1, ownerBounds.Top + 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
+        buttonGradient.Dispose()
         ' Darkens the left inner edge so the pressed face looks sunken.
         e.Graphics.DrawLine(New Pen(StartColor), ownerBounds.Left + 1, ownerBounds.Top + 2, ownerBounds.Left + 1, ownerBounds.Height - 3)
     End Sub
@@ -115,6 +120,7 @@ Public Class WindowsXP
         Dim buttonGradient As New Drawing2D.LinearGradientBrush(New Point(0, 1), New Point(0, ownerBounds.Height - 1), StartColor, FinishColor)
         buttonGradient.GammaCorrection = True
         DrawRoundRectangle(buttonGradient, 1, New Rectangle(ownerBounds.Left + 1, ownerBounds.Top + 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
+        buttonGradient.Dispose()
         e.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(255, 240, 207)), 2, 1, ownerBounds.Width - 3, 1)
         e.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(229, 151, 0)), 2, ownerBounds.Height - 2, ownerBounds.Width - 3, ownerBounds.Height - 2)
         StartColor = MediaUtilities.FromRgb(255, 255, 255)
@@ -126,6 +132,7 @@ Public Class WindowsXP
         buttonGradient.InterpolationColors = ColorBlend
         buttonGradient.GammaCorrection = True
         e.Graphics.FillRectangle(buttonGradient, ownerBounds.Left + 3, ownerBounds.Top + 3, ownerBounds.Width - 6, ownerBounds.Height - 6)
+        buttonGradient.Dispose()
     End Sub
 
     Private Sub DrawButtonNormal(ByVal e As PaintEventArgs)
@@ -140,6 +147,7 @@ Public Class WindowsXP
         buttonGradient.InterpolationColors = ColorBlend
         buttonGradient.GammaCorrection = True
         DrawRoundRectangle(buttonGradient, 1, New Rectangle(ownerBounds.Left + 1, ownerBounds.Top + 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
+        buttonGradient.Dispose()
         ' Shades the right inner edge of the raised face.
         e.Graphics.DrawLine(New Pen(BorderColor), ownerBounds.Width - 2, 2, ownerBounds.Width - 2, ownerBounds.Height - 3)
     End Sub
@@ -186,6 +194,7 @@ Public Class WindowsXP
                 ' the main text.
                 drawBrush = New SolidBrush(Color.FromArgb(191, Color.White))
                 e.Graphics.DrawString(text, font, drawBrush, New RectangleF(3, 3, ownerBounds.Width - 2, ownerBounds.Height - 2), StringFormat)
+                drawBrush.Dispose()
             End If
             drawBrush = New SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, drawBrush, New RectangleF(2, 2, ownerBounds.Width - 2, ownerBounds.Height - 2), StringFormat)
@@ -196,10 +205,13 @@ Public Class WindowsXP
             If ismouseover Then
                 drawBrush = New SolidBrush(Color.FromArgb(191, Color.White))
                 e.Graphics.DrawString(text, font, drawBrush, New RectangleF(2, 2, ownerBounds.Width - 2, ownerBounds.Height - 2), StringFormat)
+                drawBrush.Dispose()
             End If
             drawBrush = New SolidBrush(forecolor)
             e.Graphics.DrawString(text, font, drawBrush, New RectangleF(1, 1, ownerBounds.Width - 2, ownerBounds.Height - 2), StringFormat)
         End If
+        drawBrush.Dispose()
+        StringFormat.Dispose()
     End Sub
 
 #End Region
