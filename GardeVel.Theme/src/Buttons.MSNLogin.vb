@@ -214,7 +214,7 @@ Public Class MSNLoginButton
     ''' Positions here are offsets from OwnerRect.Left and Top. Each shadow is the caption
     ''' colour at alpha 64, one pixel below and right of the text.
     ''' </summary>
-    Public Function DrawText(ByVal e As PaintEventArgs, ByVal s As States, ByVal text As String, ByVal font As Font)
+    Public Sub DrawText(ByVal e As PaintEventArgs, ByVal s As States, ByVal text As String, ByVal font As Font)
         Dim brush As Brush
         Dim sf As New StringFormat
         sf.LineAlignment = StringAlignment.Center
@@ -255,7 +255,7 @@ Public Class MSNLoginButton
         brush.Dispose()
         sf.Dispose()
 
-    End Function
+    End Sub
     ''' <summary>
     ''' Same placement rules as the Macintosh DrawImage: 5-pixel margins measured from the paint
     ''' origin, each half rounded to even separately, and negative offsets for images larger
