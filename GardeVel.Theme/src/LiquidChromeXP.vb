@@ -35,7 +35,7 @@ Public Class LiquidChromeXP
         e.Graphics.FillRectangle(brush, New Rectangle(_TopLeft.X, _TopLeft.Y + radius, rect.Width, rect.Height - radius * 2))
         e.Graphics.FillRectangle(brush, New Rectangle(_TopLeft.X + radius, _TopLeft.Y, rect.Width - radius * 2, rect.Height))
     End Sub
-    Private Sub DrawGlassBorderMac(e As System.Windows.Forms.PaintEventArgs, state As States)
+    Private Sub DrawGlassBorder(e As System.Windows.Forms.PaintEventArgs, state As States)
         Dim brush As Brush
         If state = GardeVel.Theme.States.Disabled Then
             brush = New SolidBrush(MediaUtilities.FromRgb(&HC9, &HC7, &HBA))
@@ -46,14 +46,14 @@ Public Class LiquidChromeXP
         FillRoundRectangle(brush, 4, New Rectangle(0, 0, ownerBounds.Width, ownerBounds.Height), e)
         brush.Dispose()
     End Sub
-    Private Sub DrawGlassMac(e As System.Windows.Forms.PaintEventArgs)
+    Private Sub DrawGlassDisabled(e As System.Windows.Forms.PaintEventArgs)
         Dim brush As SolidBrush = New SolidBrush(MediaUtilities.FromRgb(245, 244, 234))
         ' This layer is offset by ownerBounds.Left/Top, while the other layers use fixed
         ' coordinates. The two agree only when the rectangle passed to New sits at 0,0.
         FillRoundRectangle(brush, 3, New Rectangle(ownerBounds.Left + 1, ownerBounds.Top + 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
         brush.Dispose()
     End Sub
-    Private Sub DrawGlassFocusMac(e As System.Windows.Forms.PaintEventArgs)
+    Private Sub DrawGlassFocused(e As System.Windows.Forms.PaintEventArgs)
         Dim Colorz As ColorBlend = New ColorBlend
         Dim brush As SolidBrush = New SolidBrush(MediaUtilities.FromRgb(&H99, &HD6, &HFF))
         ' Each later fill is smaller or inset, leaving a one-pixel band of the fill before it as a
@@ -80,7 +80,7 @@ Public Class LiquidChromeXP
         FillRoundRectangle(_Gradient, 1, New Rectangle(3, 3, ownerBounds.Width - 6, ownerBounds.Height - 6), e)
         _Gradient.Dispose()
     End Sub
-    Private Sub DrawGlassBorder(e As System.Windows.Forms.PaintEventArgs)
+    Private Sub DrawGlassNormal(e As System.Windows.Forms.PaintEventArgs)
         Dim Colorz As ColorBlend = New ColorBlend
         Dim brush As SolidBrush = New SolidBrush(Color.White)
         FillRoundRectangle(brush, 3, New Rectangle(1, 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
@@ -101,7 +101,7 @@ Public Class LiquidChromeXP
         FillRoundRectangle(_Gradient, 2, New Rectangle(2, 2, ownerBounds.Width - 4, ownerBounds.Height - 4), e)
         _Gradient.Dispose()
     End Sub
-    Private Sub DrawGlassHot(e As System.Windows.Forms.PaintEventArgs)
+    Private Sub DrawGlassPressed(e As System.Windows.Forms.PaintEventArgs)
         Dim brush As SolidBrush = New SolidBrush(MediaUtilities.FromRgb(&H89, &H8D, &H92))
         FillRoundRectangle(brush, 3, New Rectangle(1, 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
         brush.Dispose()
@@ -116,7 +116,7 @@ Public Class LiquidChromeXP
         FillRoundRectangle(_Gradient, 1, New Rectangle(2, 2, ownerBounds.Width - 4, ownerBounds.Height - 4), e)
         _Gradient.Dispose()
     End Sub
-    Private Sub DrawGlassPressed(e As System.Windows.Forms.PaintEventArgs)
+    Private Sub DrawGlassHot(e As System.Windows.Forms.PaintEventArgs)
         Dim Colorz As ColorBlend = New ColorBlend
         Dim brush As SolidBrush = New SolidBrush(MediaUtilities.FromRgb(&HFF, &HD6, &H99))
         FillRoundRectangle(brush, 3, New Rectangle(1, 1, ownerBounds.Width - 2, ownerBounds.Height - 2), e)
@@ -144,20 +144,20 @@ Public Class LiquidChromeXP
     ''' at the edge. A state outside these five leaves only the border.
     ''' </summary>
     Public Sub DrawTheme(e As System.Windows.Forms.PaintEventArgs, state As States, textfx As Boolean)
-        DrawGlassBorderMac(e, state)
+        DrawGlassBorder(e, state)
         ' DrawText reads this flag, so DrawTheme must run before DrawText in each paint for the
         ' glow setting to apply.
         textEffects = textfx
         If state = States.Normal Then
-            DrawGlassBorder(e)
+            DrawGlassNormal(e)
         ElseIf state = States.MouseOver Then
-            DrawGlassPressed(e)
-        ElseIf state = States.Focused Then
-            DrawGlassFocusMac(e)
-        ElseIf state = States.MouseDown Then
             DrawGlassHot(e)
+        ElseIf state = States.Focused Then
+            DrawGlassFocused(e)
+        ElseIf state = States.MouseDown Then
+            DrawGlassPressed(e)
         ElseIf state = States.Disabled Then
-            DrawGlassMac(e)
+            DrawGlassDisabled(e)
         End If
     End Sub
     Public Sub DrawText(e As System.Windows.Forms.PaintEventArgs, s As States, text As String, font As System.Drawing.Font, forecolor As System.Drawing.Color)

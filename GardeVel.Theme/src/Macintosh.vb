@@ -12,7 +12,7 @@ Imports Media
 Public Class Macintosh
     Private OwnerRect As Rectangle
     Private HasTextFX As Boolean
-    Private Color_P As Color
+    Private BaseColor As Color
     Public Sub New(ByVal Owner As Rectangle)
         OwnerRect = Owner
     End Sub
@@ -31,8 +31,8 @@ Public Class Macintosh
     ''' Base layer over the whole bounds. The state layers drawn after it are inset, so this one
     ''' must come first or it would cover them.
     ''' </summary>
-    Private Sub D3F(ByVal b As PaintEventArgs)
-        Dim u As New SolidBrush(MediaUtilities.FuseColor(Color.Black, MediaUtilities.SoftLightBlend(Color_P, Color.Black, 100), 50))
+    Private Sub DrawBase(ByVal b As PaintEventArgs)
+        Dim u As New SolidBrush(MediaUtilities.FuseColor(Color.Black, MediaUtilities.SoftLightBlend(BaseColor, Color.Black, 100), 50))
         DrawFilled(u, New Rectangle(OwnerRect.Left, OwnerRect.Top, OwnerRect.Width, OwnerRect.Height), b)
         u.Dispose()
     End Sub
@@ -42,8 +42,8 @@ Public Class Macintosh
     ''' bottom inner edge, and the dark lines shade the top and left. This is the reverse of the
     ''' raised face.
     ''' </summary>
-    Private Sub D1GF(ByVal b As PaintEventArgs)
-        Dim p As Color = MediaUtilities.FuseColor(Color.Black, MediaUtilities.SoftLightBlend(Color_P, Color.Black, 100), 30) 'The normal light edge
+    Private Sub DrawPressed(ByVal b As PaintEventArgs)
+        Dim p As Color = MediaUtilities.FuseColor(Color.Black, MediaUtilities.SoftLightBlend(BaseColor, Color.Black, 100), 30) 'The normal light edge
         Dim e As Color
         Dim u As New SolidBrush(MediaUtilities.SoftLightBlend(p, Color.Black, 75)) 'Dark edge
         DrawFilled(u, New Rectangle(OwnerRect.Left + 1, OwnerRect.Top + 1, OwnerRect.Width - 2, OwnerRect.Height - 2), b)
@@ -67,21 +67,21 @@ Public Class Macintosh
     ''' starting a pixel further in, so white remains only on the top row and left column. With
     ''' Width 20, white spans x 2 to 17 and the face spans x 3 to 17.
     ''' </summary>
-    Private Sub D2F(ByVal b As PaintEventArgs)
+    Private Sub DrawRaised(ByVal b As PaintEventArgs)
         Dim e As Color
-        Dim u As New SolidBrush(MediaUtilities.FuseColor(Color.Black, MediaUtilities.SoftLightBlend(Color_P, Color.Black, 100), 30)) 'The dark base edge
+        Dim u As New SolidBrush(MediaUtilities.FuseColor(Color.Black, MediaUtilities.SoftLightBlend(BaseColor, Color.Black, 100), 30)) 'The dark base edge
         DrawFilled(u, New Rectangle(OwnerRect.Left + 1, OwnerRect.Top + 1, OwnerRect.Width - 2, OwnerRect.Height - 2), b)
         u.Dispose()
-        u = New SolidBrush(Color_P)
+        u = New SolidBrush(BaseColor)
         DrawFilled(u, New Rectangle(OwnerRect.Left + 1, OwnerRect.Top + 1, OwnerRect.Width - 3, OwnerRect.Height - 3), b)
         u.Dispose()
         u = New SolidBrush(Color.White)
         DrawFilled(u, New Rectangle(OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 4, OwnerRect.Height - 4), b)
         u.Dispose()
-        u = New SolidBrush(Color_P)
+        u = New SolidBrush(BaseColor)
         DrawFilled(u, New Rectangle(OwnerRect.Left + 3, OwnerRect.Top + 3, OwnerRect.Width - 5, OwnerRect.Height - 5), b)
         u.Dispose()
-        e = MediaUtilities.SoftLightBlend(Color_P, Color.Black, 50) 'The dark base edge
+        e = MediaUtilities.SoftLightBlend(BaseColor, Color.Black, 50) 'The dark base edge
         b.Graphics.DrawLine(New Pen(e), OwnerRect.Left + 1, OwnerRect.Top + OwnerRect.Height - 3, OwnerRect.Left + OwnerRect.Width - 4, OwnerRect.Top + OwnerRect.Height - 3)
         b.Graphics.DrawLine(New Pen(e), OwnerRect.Left + OwnerRect.Width - 3, OwnerRect.Top + 1, OwnerRect.Left + OwnerRect.Width - 3, OwnerRect.Top + OwnerRect.Height - 4)
     End Sub
@@ -91,18 +91,18 @@ Public Class Macintosh
     ''' </summary>
     Public Sub DrawTheme(ByVal e As PaintEventArgs, ByVal state As States, ByVal textfx As Boolean, ByVal themecolor As Color)
         HasTextFX = textfx
-        Color_P = themecolor
-        Me.D3F(e)
+        BaseColor = themecolor
+        Me.DrawBase(e)
         If state = States.Normal Then
-            Me.D2F(e)
+            Me.DrawRaised(e)
         ElseIf state = States.MouseOver Then
-            Me.D2F(e)
+            Me.DrawRaised(e)
         ElseIf state = States.Focused Then
-            Me.D2F(e)
+            Me.DrawRaised(e)
         ElseIf state = States.MouseDown Then
-            Me.D1GF(e)
+            Me.DrawPressed(e)
         ElseIf state = States.Disabled Then
-            Me.D2F(e)
+            Me.DrawRaised(e)
         End If
     End Sub
 #End Region

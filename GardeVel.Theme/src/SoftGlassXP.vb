@@ -64,7 +64,7 @@ Public Class SoftGlassXP
     End Sub
 
 
-    Private Sub Dis(ByVal g As PaintEventArgs)
+    Private Sub Disabled(ByVal g As PaintEventArgs)
         Dim b As Brush = New SolidBrush(MediaUtilities.FromRgb(245, 244, 234))
         ' This layer is inset from cbound's Left and Top, not from 0,0 like the other state
         ' layers.
@@ -199,7 +199,7 @@ Public Class SoftGlassXP
         ElseIf state = States.MouseDown Then
             Me.Pressed(e)
         ElseIf state = States.Disabled Then
-            Me.Dis(e)
+            Me.Disabled(e)
         End If
 
     End Sub

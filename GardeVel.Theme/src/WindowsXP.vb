@@ -152,7 +152,7 @@ Public Class WindowsXP
         e.Graphics.DrawLine(New Pen(BorderColor), ownerBounds.Width - 2, 2, ownerBounds.Width - 2, ownerBounds.Height - 3)
     End Sub
 
-    Private ismouseover As Boolean
+    Private textEffects As Boolean
 
     ''' <summary>
     ''' Order matters here. The border fills the whole bounds, then each state face is drawn one
@@ -162,7 +162,7 @@ Public Class WindowsXP
         DrawButtonStatic(e, state)
         ' The flag is kept for DrawText, so DrawTheme must run before DrawText for the text shadow
         ' to follow it.
-        ismouseover = TextFX
+        textEffects = TextFX
         If state = States.Normal Then DrawButtonNormal(e)
         If state = States.MouseOver Then DrawButtonMouseOver(e)
         If state = States.Focused Then DrawButtonFocused(e)
@@ -189,7 +189,7 @@ Public Class WindowsXP
 
         ' A pressed button moves its text one pixel further down and right than the other states.
         If s = States.MouseDown Then
-            If ismouseover Then
+            If textEffects Then
                 ' The soft shadow is white at alpha 191 of 255, drawn one pixel below and right of
                 ' the main text.
                 drawBrush = New SolidBrush(Color.FromArgb(191, Color.White))
@@ -202,7 +202,7 @@ Public Class WindowsXP
             drawBrush = New SolidBrush(Color.FromKnownColor(KnownColor.GrayText))
             e.Graphics.DrawString(text, font, drawBrush, New RectangleF(1, 1, ownerBounds.Width - 2, ownerBounds.Height - 2), StringFormat)
         Else
-            If ismouseover Then
+            If textEffects Then
                 drawBrush = New SolidBrush(Color.FromArgb(191, Color.White))
                 e.Graphics.DrawString(text, font, drawBrush, New RectangleF(2, 2, ownerBounds.Width - 2, ownerBounds.Height - 2), StringFormat)
                 drawBrush.Dispose()
