@@ -61,7 +61,7 @@ Public Class MSNLoginButton
         f = New SolidBrush(MediaUtilities.FromRgb(224, 226, 236))
         b.Graphics.FillRectangle(f, OwnerRect.Left + 2, OwnerRect.Top + 2, OwnerRect.Width - 5, OwnerRect.Height - 5)
         f.Dispose()
-        b.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(194, 197, 209)), CType(OwnerRect.Left + 2, Single), CType(OwnerRect.Top + OwnerRect.Height - 4, Single), CType(OwnerRect.Left + OwnerRect.Width - 3, Single), CType(OwnerRect.Top + OwnerRect.Height - 4, Single))
+        b.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(194, 197, 209)), OwnerRect.Left + 2, OwnerRect.Top + OwnerRect.Height - 4, OwnerRect.Left + OwnerRect.Width - 3, OwnerRect.Top + OwnerRect.Height - 4)
 
     End Sub
     Private Sub DrawFocused(ByVal b As PaintEventArgs)
@@ -162,9 +162,9 @@ Public Class MSNLoginButton
         'Border
         b.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(186, 201, 245)), OwnerRect.Left + OwnerRect.Width - 4, OwnerRect.Top + 3, OwnerRect.Left + OwnerRect.Width - 4, OwnerRect.Top + OwnerRect.Height - 4)
         'Second to bottom line.
-        startX = CType(OwnerRect.Left + 2, Single)
-        y = CType(OwnerRect.Top + OwnerRect.Height - 3, Single)
-        changeX = CType((OwnerRect.Width - 4) / 4, Single)
+        startX = OwnerRect.Left + 2
+        y = OwnerRect.Top + OwnerRect.Height - 3
+        changeX = (OwnerRect.Width - 4) / 4
         ' Every band line ends at the same right edge but starts changeX further right than
         ' the last. Later lines therefore overwrite the tail of earlier ones, leaving four
         ' quarter-width bands. Width 84 gives a changeX of 20, with starts at Left+2, 22, 42
@@ -178,7 +178,7 @@ Public Class MSNLoginButton
         startX += changeX
         b.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(17, 147, 49)), startX, y, OwnerRect.Left + OwnerRect.Width - 3, y)
         'Bottom line
-        startX = CType(OwnerRect.Left + 2, Single)
+        startX = OwnerRect.Left + 2
         ' y decreases here, so this row lies one pixel above the row just drawn.
         y -= 1
         b.Graphics.DrawLine(New Pen(MediaUtilities.FromRgb(251, 181, 42)), startX, y, OwnerRect.Left + OwnerRect.Width - 3, y)
@@ -266,30 +266,30 @@ Public Class MSNLoginButton
         Select Case ImageAlign
             Case ContentAlignment.BottomCenter
                 imgLeft = Convert.ToInt32(OwnerRect.Width / 2) - Convert.ToInt32(Image.Width / 2)
-                imgTop = Convert.ToInt32(OwnerRect.Height) - Convert.ToInt32(Image.Height) - 5
+                imgTop = OwnerRect.Height - Image.Height - 5
             Case ContentAlignment.BottomLeft
-                imgLeft = Convert.ToInt32(5)
-                imgTop = Convert.ToInt32(OwnerRect.Height) - Convert.ToInt32(Image.Height) - 5
+                imgLeft = 5
+                imgTop = OwnerRect.Height - Image.Height - 5
             Case ContentAlignment.BottomRight
-                imgLeft = Convert.ToInt32(OwnerRect.Width) - Convert.ToInt32(Image.Width) - 5
-                imgTop = Convert.ToInt32(OwnerRect.Height) - Convert.ToInt32(Image.Height) - 5
+                imgLeft = OwnerRect.Width - Image.Width - 5
+                imgTop = OwnerRect.Height - Image.Height - 5
             Case ContentAlignment.MiddleCenter
                 imgLeft = Convert.ToInt32(OwnerRect.Width / 2) - Convert.ToInt32(Image.Width / 2)
                 imgTop = Convert.ToInt32(OwnerRect.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.MiddleLeft
-                imgLeft = Convert.ToInt32(5)
+                imgLeft = 5
                 imgTop = Convert.ToInt32(OwnerRect.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.MiddleRight
-                imgLeft = Convert.ToInt32(OwnerRect.Width) - Convert.ToInt32(Image.Width) - 5
+                imgLeft = OwnerRect.Width - Image.Width - 5
                 imgTop = Convert.ToInt32(OwnerRect.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.TopCenter
                 imgLeft = Convert.ToInt32(OwnerRect.Width / 2) - Convert.ToInt32(Image.Width / 2)
                 imgTop = 5
             Case ContentAlignment.TopLeft
-                imgLeft = Convert.ToInt32(5)
+                imgLeft = 5
                 imgTop = 5
             Case ContentAlignment.TopRight
-                imgLeft = Convert.ToInt32(OwnerRect.Width) - Convert.ToInt32(Image.Width) - 5
+                imgLeft = OwnerRect.Width - Image.Width - 5
                 imgTop = 5
         End Select
         e.Graphics.DrawImage(Image, New Point(imgLeft, imgTop))

@@ -158,30 +158,30 @@ Public Class Macintosh
         Select Case ImageAlign
             Case ContentAlignment.BottomCenter
                 imgLeft = Convert.ToInt32(OwnerRect.Width / 2) - Convert.ToInt32(Image.Width / 2)
-                imgTop = Convert.ToInt32(OwnerRect.Height) - Convert.ToInt32(Image.Height) - 5
+                imgTop = OwnerRect.Height - Image.Height - 5
             Case ContentAlignment.BottomLeft
-                imgLeft = Convert.ToInt32(5)
-                imgTop = Convert.ToInt32(OwnerRect.Height) - Convert.ToInt32(Image.Height) - 5
+                imgLeft = 5
+                imgTop = OwnerRect.Height - Image.Height - 5
             Case ContentAlignment.BottomRight
-                imgLeft = Convert.ToInt32(OwnerRect.Width) - Convert.ToInt32(Image.Width) - 5
-                imgTop = Convert.ToInt32(OwnerRect.Height) - Convert.ToInt32(Image.Height) - 5
+                imgLeft = OwnerRect.Width - Image.Width - 5
+                imgTop = OwnerRect.Height - Image.Height - 5
             Case ContentAlignment.MiddleCenter
                 imgLeft = Convert.ToInt32(OwnerRect.Width / 2) - Convert.ToInt32(Image.Width / 2)
                 imgTop = Convert.ToInt32(OwnerRect.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.MiddleLeft
-                imgLeft = Convert.ToInt32(5)
+                imgLeft = 5
                 imgTop = Convert.ToInt32(OwnerRect.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.MiddleRight
-                imgLeft = Convert.ToInt32(OwnerRect.Width) - Convert.ToInt32(Image.Width) - 5
+                imgLeft = OwnerRect.Width - Image.Width - 5
                 imgTop = Convert.ToInt32(OwnerRect.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.TopCenter
                 imgLeft = Convert.ToInt32(OwnerRect.Width / 2) - Convert.ToInt32(Image.Width / 2)
                 imgTop = 5
             Case ContentAlignment.TopLeft
-                imgLeft = Convert.ToInt32(5)
+                imgLeft = 5
                 imgTop = 5
             Case ContentAlignment.TopRight
-                imgLeft = Convert.ToInt32(OwnerRect.Width) - Convert.ToInt32(Image.Width) - 5
+                imgLeft = OwnerRect.Width - Image.Width - 5
                 imgTop = 5
         End Select
         e.Graphics.DrawImage(Image, New Point(imgLeft, imgTop))

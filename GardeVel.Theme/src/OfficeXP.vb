@@ -131,15 +131,15 @@ Public Class OfficeXP
     Public Sub DrawImage(ByVal e As PaintEventArgs, ByVal Image As Image, ByVal ImageAlign As ContentAlignment)
         Dim x, y As Integer
         Select Case ImageAlign
-            Case ContentAlignment.BottomCenter : x = CType(CInt(Area.Width / 2) - CInt(Image.Width / 2), Integer) : y = CType(CInt(Area.Height) - CInt(Image.Height) - 5, Integer)
-            Case ContentAlignment.BottomLeft : x = CInt(5) : y = CType(CInt(Area.Height) - CInt(Image.Height) - 5, Integer)
-            Case ContentAlignment.BottomRight : x = CType(CInt(Area.Width) - CInt(Image.Width) - 5, Integer) : y = CType(CInt(Area.Height) - CInt(Image.Height) - 5, Integer)
-            Case ContentAlignment.MiddleCenter : x = CType(CInt(Area.Width / 2) - CInt(Image.Width / 2), Integer) : y = CType(CInt(Area.Height / 2) - CInt(Image.Height / 2), Integer)
-            Case ContentAlignment.MiddleLeft : x = CInt(5) : y = CType(CInt(Area.Height / 2) - CInt(Image.Height / 2), Integer)
-            Case ContentAlignment.MiddleRight : x = CType(CInt(Area.Width) - CInt(Image.Width) - 5, Integer) : y = CType(CInt(Area.Height / 2) - CInt(Image.Height / 2), Integer)
-            Case ContentAlignment.TopCenter : x = CType(CInt(Area.Width / 2) - CInt(Image.Width / 2), Integer) : y = CInt(5)
-            Case ContentAlignment.TopLeft : x = CInt(5) : y = CInt(5)
-            Case ContentAlignment.TopRight : x = CType(CInt(Area.Width) - CInt(Image.Width) - 5, Integer) : y = CInt(5)
+            Case ContentAlignment.BottomCenter : x = CInt(Area.Width / 2) - CInt(Image.Width / 2) : y = Area.Height - Image.Height - 5
+            Case ContentAlignment.BottomLeft : x = 5 : y = Area.Height - Image.Height - 5
+            Case ContentAlignment.BottomRight : x = Area.Width - Image.Width - 5 : y = Area.Height - Image.Height - 5
+            Case ContentAlignment.MiddleCenter : x = CInt(Area.Width / 2) - CInt(Image.Width / 2) : y = CInt(Area.Height / 2) - CInt(Image.Height / 2)
+            Case ContentAlignment.MiddleLeft : x = 5 : y = CInt(Area.Height / 2) - CInt(Image.Height / 2)
+            Case ContentAlignment.MiddleRight : x = Area.Width - Image.Width - 5 : y = CInt(Area.Height / 2) - CInt(Image.Height / 2)
+            Case ContentAlignment.TopCenter : x = CInt(Area.Width / 2) - CInt(Image.Width / 2) : y = 5
+            Case ContentAlignment.TopLeft : x = 5 : y = 5
+            Case ContentAlignment.TopRight : x = Area.Width - Image.Width - 5 : y = 5
         End Select
         e.Graphics.DrawImage(Image, New Point(x, y))
     End Sub

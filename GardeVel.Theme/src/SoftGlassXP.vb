@@ -259,30 +259,30 @@ Public Class SoftGlassXP
         Select Case ImageAlign
             Case ContentAlignment.BottomCenter
                 xImage = Convert.ToInt32(cbound.Width / 2) - Convert.ToInt32(Image.Width / 2)
-                yImage = Convert.ToInt32(cbound.Height) - Convert.ToInt32(Image.Height) - 5
+                yImage = cbound.Height - Image.Height - 5
             Case ContentAlignment.BottomLeft
-                xImage = Convert.ToInt32(5)
-                yImage = Convert.ToInt32(cbound.Height) - Convert.ToInt32(Image.Height) - 5
+                xImage = 5
+                yImage = cbound.Height - Image.Height - 5
             Case ContentAlignment.BottomRight
-                xImage = Convert.ToInt32(cbound.Width) - Convert.ToInt32(Image.Width) - 5
-                yImage = Convert.ToInt32(cbound.Height) - Convert.ToInt32(Image.Height) - 5
+                xImage = cbound.Width - Image.Width - 5
+                yImage = cbound.Height - Image.Height - 5
             Case ContentAlignment.MiddleCenter
                 xImage = Convert.ToInt32(cbound.Width / 2) - Convert.ToInt32(Image.Width / 2)
                 yImage = Convert.ToInt32(cbound.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.MiddleLeft
-                xImage = Convert.ToInt32(5)
+                xImage = 5
                 yImage = Convert.ToInt32(cbound.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.MiddleRight
-                xImage = Convert.ToInt32(cbound.Width) - Convert.ToInt32(Image.Width) - 5
+                xImage = cbound.Width - Image.Width - 5
                 yImage = Convert.ToInt32(cbound.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.TopCenter
                 xImage = Convert.ToInt32(cbound.Width / 2) - Convert.ToInt32(Image.Width / 2)
                 yImage = 5
             Case ContentAlignment.TopLeft
-                xImage = Convert.ToInt32(5)
+                xImage = 5
                 yImage = 5
             Case ContentAlignment.TopRight
-                xImage = Convert.ToInt32(cbound.Width) - Convert.ToInt32(Image.Width) - 5
+                xImage = cbound.Width - Image.Width - 5
                 yImage = 5
         End Select
 

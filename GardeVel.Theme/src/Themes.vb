@@ -208,30 +208,30 @@ Public Class Aqua
                 ' Convert.ToInt32 of a Double rounds half to even. A 75 px wide control and a 25
                 ' px image give 38 - 12 = 26. The edge cases keep a 5 px margin.
                 imgWidth = Convert.ToInt32(Dimension.Width / 2) - Convert.ToInt32(Image.Width / 2)
-                imgHeight = Convert.ToInt32(Dimension.Height) - Convert.ToInt32(Image.Height) - 5
+                imgHeight = Dimension.Height - Image.Height - 5
             Case ContentAlignment.BottomLeft
-                imgWidth = Convert.ToInt32(5)
-                imgHeight = Convert.ToInt32(Dimension.Height) - Convert.ToInt32(Image.Height) - 5
+                imgWidth = 5
+                imgHeight = Dimension.Height - Image.Height - 5
             Case ContentAlignment.BottomRight
-                imgWidth = Convert.ToInt32(Dimension.Width) - Convert.ToInt32(Image.Width) - 5
-                imgHeight = Convert.ToInt32(Dimension.Height) - Convert.ToInt32(Image.Height) - 5
+                imgWidth = Dimension.Width - Image.Width - 5
+                imgHeight = Dimension.Height - Image.Height - 5
             Case ContentAlignment.MiddleCenter
                 imgWidth = Convert.ToInt32(Dimension.Width / 2) - Convert.ToInt32(Image.Width / 2)
                 imgHeight = Convert.ToInt32(Dimension.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.MiddleLeft
-                imgWidth = Convert.ToInt32(5)
+                imgWidth = 5
                 imgHeight = Convert.ToInt32(Dimension.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.MiddleRight
-                imgWidth = Convert.ToInt32(Dimension.Width) - Convert.ToInt32(Image.Width) - 5
+                imgWidth = Dimension.Width - Image.Width - 5
                 imgHeight = Convert.ToInt32(Dimension.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.TopCenter
                 imgWidth = Convert.ToInt32(Dimension.Width / 2) - Convert.ToInt32(Image.Width / 2)
                 imgHeight = 5
             Case ContentAlignment.TopLeft
-                imgWidth = Convert.ToInt32(5)
+                imgWidth = 5
                 imgHeight = 5
             Case ContentAlignment.TopRight
-                imgWidth = Convert.ToInt32(Dimension.Width) - Convert.ToInt32(Image.Width) - 5
+                imgWidth = Dimension.Width - Image.Width - 5
                 imgHeight = 5
         End Select
         e.Graphics.DrawImage(Image, New Point(imgWidth, imgHeight))
@@ -353,30 +353,30 @@ Public Class Hover3D
         Select Case ImageAlign
             Case ContentAlignment.BottomCenter
                 imgWidth = Convert.ToInt32(Dimension.Width / 2) - Convert.ToInt32(Image.Width / 2)
-                imgHeight = Convert.ToInt32(Dimension.Height) - Convert.ToInt32(Image.Height) - 5
+                imgHeight = Dimension.Height - Image.Height - 5
             Case ContentAlignment.BottomLeft
-                imgWidth = Convert.ToInt32(5)
-                imgHeight = Convert.ToInt32(Dimension.Height) - Convert.ToInt32(Image.Height) - 5
+                imgWidth = 5
+                imgHeight = Dimension.Height - Image.Height - 5
             Case ContentAlignment.BottomRight
-                imgWidth = Convert.ToInt32(Dimension.Width) - Convert.ToInt32(Image.Width) - 5
-                imgHeight = Convert.ToInt32(Dimension.Height) - Convert.ToInt32(Image.Height) - 5
+                imgWidth = Dimension.Width - Image.Width - 5
+                imgHeight = Dimension.Height - Image.Height - 5
             Case ContentAlignment.MiddleCenter
                 imgWidth = Convert.ToInt32(Dimension.Width / 2) - Convert.ToInt32(Image.Width / 2)
                 imgHeight = Convert.ToInt32(Dimension.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.MiddleLeft
-                imgWidth = Convert.ToInt32(5)
+                imgWidth = 5
                 imgHeight = Convert.ToInt32(Dimension.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.MiddleRight
-                imgWidth = Convert.ToInt32(Dimension.Width) - Convert.ToInt32(Image.Width) - 5
+                imgWidth = Dimension.Width - Image.Width - 5
                 imgHeight = Convert.ToInt32(Dimension.Height / 2) - Convert.ToInt32(Image.Height / 2)
             Case ContentAlignment.TopCenter
                 imgWidth = Convert.ToInt32(Dimension.Width / 2) - Convert.ToInt32(Image.Width / 2)
                 imgHeight = 5
             Case ContentAlignment.TopLeft
-                imgWidth = Convert.ToInt32(5)
+                imgWidth = 5
                 imgHeight = 5
             Case ContentAlignment.TopRight
-                imgWidth = Convert.ToInt32(Dimension.Width) - Convert.ToInt32(Image.Width) - 5
+                imgWidth = Dimension.Width - Image.Width - 5
                 imgHeight = 5
         End Select
         e.Graphics.DrawImage(Image, New Point(imgWidth, imgHeight))

@@ -229,31 +229,31 @@ Public Class WindowsXP
                 ' Convert.ToInt32 rounds halves to even. Example: Width 75 and image width 16 give
                 ' 38 - 8 = 30.
                 iX = Convert.ToInt32(ownerBounds.Width / 2.0) - Convert.ToInt32(Image.Width / 2.0)
-                iY = Convert.ToInt32(ownerBounds.Height) - Convert.ToInt32(Image.Height) - 5
+                iY = ownerBounds.Height - Image.Height - 5
             Case ContentAlignment.BottomLeft
-                iX = Convert.ToInt32(5)
-                iY = Convert.ToInt32(ownerBounds.Height) - Convert.ToInt32(Image.Height) - 5
+                iX = 5
+                iY = ownerBounds.Height - Image.Height - 5
             Case ContentAlignment.BottomRight
-                iX = Convert.ToInt32(ownerBounds.Width) - Convert.ToInt32(Image.Width) - 5
-                iY = Convert.ToInt32(ownerBounds.Height) - Convert.ToInt32(Image.Height) - 5
+                iX = ownerBounds.Width - Image.Width - 5
+                iY = ownerBounds.Height - Image.Height - 5
             Case ContentAlignment.MiddleCenter
                 iX = Convert.ToInt32(ownerBounds.Width / 2.0) - Convert.ToInt32(Image.Width / 2.0)
                 iY = Convert.ToInt32(ownerBounds.Height / 2.0) - Convert.ToInt32(Image.Height / 2.0)
             Case ContentAlignment.MiddleLeft
-                iX = Convert.ToInt32(5)
+                iX = 5
                 iY = Convert.ToInt32(ownerBounds.Height / 2.0) - Convert.ToInt32(Image.Height / 2.0)
             Case ContentAlignment.MiddleRight
-                iX = Convert.ToInt32(ownerBounds.Width) - Convert.ToInt32(Image.Width) - 5
+                iX = ownerBounds.Width - Image.Width - 5
                 iY = Convert.ToInt32(ownerBounds.Height / 2.0) - Convert.ToInt32(Image.Height / 2.0)
             Case ContentAlignment.TopCenter
                 iX = Convert.ToInt32(ownerBounds.Width / 2.0) - Convert.ToInt32(Image.Width / 2.0)
-                iY = Convert.ToInt32(5)
+                iY = 5
             Case ContentAlignment.TopLeft
-                iX = Convert.ToInt32(5)
-                iY = Convert.ToInt32(5)
+                iX = 5
+                iY = 5
             Case ContentAlignment.TopRight
-                iX = Convert.ToInt32(ownerBounds.Width) - Convert.ToInt32(Image.Width) - 5
-                iY = Convert.ToInt32(5)
+                iX = ownerBounds.Width - Image.Width - 5
+                iY = 5
         End Select
         ' An alignment outside the nine cases leaves iX and iY at zero, which draws the image at
         ' the top-left corner.
