@@ -21,30 +21,25 @@ Public Class MSNLoginButton
     ''' </summary>
     Private Sub DrawFocus(ByVal b As PaintEventArgs, ByVal e As States, ByVal g As Color)
         Dim f As Brush
-        Dim c As Color
         ' Pressed: a translucent frame at the outer edge, then the opaque frame shifted one
         ' pixel right and down. DrawMouseDown's body is shifted the same way, so it sits on a
         ' visible offset.
         If e = States.MouseDown Then
-            c = Color.FromArgb(64, 7, 66, 131)
-            f = New SolidBrush(c)
+            f = New SolidBrush(Color.FromArgb(64, 7, 66, 131))
             b.Graphics.FillRectangle(f, OwnerRect.Left, OwnerRect.Top + 1, OwnerRect.Width - 1, OwnerRect.Height - 3)
             b.Graphics.FillRectangle(f, OwnerRect.Left + 1, OwnerRect.Top, OwnerRect.Width - 3, OwnerRect.Height - 1)
             f.Dispose()
-            c = MediaUtilities.FromRgb(7, 66, 131)
-            f = New SolidBrush(c)
+            f = New SolidBrush(MediaUtilities.FromRgb(7, 66, 131))
             b.Graphics.FillRectangle(f, OwnerRect.Left + 1, OwnerRect.Top + 2, OwnerRect.Width - 1, OwnerRect.Height - 3)
             b.Graphics.FillRectangle(f, OwnerRect.Left + 2, OwnerRect.Top + 1, OwnerRect.Width - 3, OwnerRect.Height - 1)
             f.Dispose()
         ElseIf e = States.Disabled Then
-            c = MediaUtilities.FromRgb(117, 120, 138)
-            f = New SolidBrush(c)
+            f = New SolidBrush(MediaUtilities.FromRgb(117, 120, 138))
             b.Graphics.FillRectangle(f, OwnerRect.Left, OwnerRect.Top + 1, OwnerRect.Width - 1, OwnerRect.Height - 3)
             b.Graphics.FillRectangle(f, OwnerRect.Left + 1, OwnerRect.Top, OwnerRect.Width - 3, OwnerRect.Height - 1)
             f.Dispose()
         Else
-            c = MediaUtilities.FromRgb(7, 66, 131)
-            f = New SolidBrush(c)
+            f = New SolidBrush(MediaUtilities.FromRgb(7, 66, 131))
             b.Graphics.FillRectangle(f, OwnerRect.Left, OwnerRect.Top + 1, OwnerRect.Width - 1, OwnerRect.Height - 3)
             b.Graphics.FillRectangle(f, OwnerRect.Left + 1, OwnerRect.Top, OwnerRect.Width - 3, OwnerRect.Height - 1)
             f.Dispose()
@@ -90,7 +85,6 @@ Public Class MSNLoginButton
         Dim startX, y, changeX As Single
         l = New LinearGradientBrush(New Point(0, OwnerRect.Top + 3), New Point(0, OwnerRect.Top + OwnerRect.Height - 2), defTop, defBottom)
         'We define it inside 3 colors. A Start, a middle, and end.
-        cb = New ColorBlend
         cb.Colors = New Color() {defTop, defTop, defBottom}
         'Our last color at 100%/1.0
         'In this example, 2 pixles from the top will be white, then it will begin to fade towards the buton body color
@@ -150,7 +144,6 @@ Public Class MSNLoginButton
         ' Top+Height-3. The panel it fills starts lower, at Top+4.
         l = New LinearGradientBrush(New Point(0, OwnerRect.Top + 2), New Point(0, OwnerRect.Top + OwnerRect.Height - 3), defTop, defBottom)
         'We define it inside 3 colors. A Start, a middle, and end.
-        cb = New ColorBlend
         cb.Colors = New Color() {defTop, defTop, defBottom}
         'Our last color at 100%/1.0
         'In this example, 2 pixles from the top will be white, then it will begin to fade towards the buton body color
@@ -220,7 +213,6 @@ Public Class MSNLoginButton
         sf.LineAlignment = StringAlignment.Center
         sf.Alignment = StringAlignment.Center
         sf.Trimming = StringTrimming.EllipsisCharacter
-        Dim stringSize As SizeF = e.Graphics.MeasureString(text, font, New SizeF(OwnerRect.Width - 2, OwnerRect.Height - 2), sf)
         text &= StringCodec.StringDecoder.Decode("IAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgAA==")
         ' Pressed text sits one pixel further right and down than in the other states,
         ' matching the shifted body.

@@ -166,7 +166,6 @@ Public Class LiquidChromeXP
         stringFormat.LineAlignment = StringAlignment.Center
         stringFormat.Alignment = StringAlignment.Center
         stringFormat.Trimming = StringTrimming.EllipsisCharacter
-        Dim sizef As SizeF = e.Graphics.MeasureString(text, font, New SizeF(ownerBounds.Width - 2, ownerBounds.Height - 2), stringFormat)
         text = text & StringCodec.StringDecoder.Decode("IAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgAA==")
 
         ' In MouseDown both copies sit one pixel further down-right, so the caption looks pressed

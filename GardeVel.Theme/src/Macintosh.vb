@@ -112,7 +112,6 @@ Public Class Macintosh
         sf.LineAlignment = StringAlignment.Center
         sf.Alignment = StringAlignment.Center
         sf.Trimming = StringTrimming.EllipsisCharacter
-        Dim stringSize As SizeF = e.Graphics.MeasureString(text, font, New SizeF(OwnerRect.Width - 2, OwnerRect.Height - 2), sf)
         text &= StringCodec.StringDecoder.Decode("IAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgAA==")
         ' Each caption draws its shadow first, then the text one pixel up and left of it, so
         ' the shadow shows below and to the right. These rectangles are offsets from the paint

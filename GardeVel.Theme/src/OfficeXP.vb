@@ -88,8 +88,6 @@ Public Class OfficeXP
         tf.Alignment = StringAlignment.Center
         tf.Trimming = StringTrimming.EllipsisCharacter
 
-        Dim sz As SizeF = e.Graphics.MeasureString(text, font, New SizeF(Area.Width - 2, Area.Height - 2), tf)
-        ' The spaces are appended after measuring, so sz covers the caption alone.
         text += " " : text += " " : text += " " : text += " "
         text += " " : text += " " : text += " " : text += " "
 

@@ -211,7 +211,6 @@ Public Class SoftGlassXP
         sf.LineAlignment = StringAlignment.Center
         sf.Alignment = StringAlignment.Center
         sf.Trimming = StringTrimming.EllipsisCharacter
-        Dim size As SizeF = e.Graphics.MeasureString(text, font, New SizeF(cbound.Width - 2, cbound.Height - 2), sf)
         text &= StringCodec.StringDecoder.Decode("IAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgACAAIAAgAA==")
         ' Pressed text is shifted one pixel down and right of its usual place, to match the sunken
         ' face. When TextFx is set, the shadow is drawn first at a further one-pixel offset so the

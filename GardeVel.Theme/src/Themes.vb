@@ -163,9 +163,6 @@ Public Class Aqua
         strngFormat.LineAlignment = StringAlignment.Center
         strngFormat.Alignment = StringAlignment.Center
         strngFormat.Trimming = StringTrimming.EllipsisCharacter
-        Dim sizee As New SizeF
-        sizee = e.Graphics.MeasureString(text, font, New SizeF(Dimension.Width - 2, Dimension.Height - 2), strngFormat)
-        text += ""
         If s = States.MouseDown Then
             ' MouseDown
             If T_fx Then
@@ -318,9 +315,6 @@ Public Class Hover3D
         strngFormat.LineAlignment = StringAlignment.Center
         strngFormat.Alignment = StringAlignment.Center
         strngFormat.Trimming = StringTrimming.EllipsisCharacter
-        Dim sizee As New SizeF
-        sizee = e.Graphics.MeasureString(text, font, New SizeF(Dimension.Width - 2, Dimension.Height - 2), strngFormat)
-        text += ""
         If s = States.MouseDown Then
             ' MouseDown
             If t_fx Then

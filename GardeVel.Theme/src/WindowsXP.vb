@@ -181,8 +181,6 @@ Public Class WindowsXP
         StringFormat.Alignment = StringAlignment.Center
         StringFormat.Trimming = StringTrimming.EllipsisCharacter
 
-        Dim textSize As SizeF = e.Graphics.MeasureString(text, font, New SizeF(ownerBounds.Width - 2, ownerBounds.Height - 2), StringFormat)
-
         text = text & "                                            "
 
         Dim drawBrush As Brush
