@@ -141,8 +141,7 @@ Public Class Office2003
         tf.Alignment = StringAlignment.Center
         tf.Trimming = StringTrimming.EllipsisCharacter
 
-        text += " " : text += " " : text += " " : text += " "
-        text += " " : text += " " : text += " " : text += " "
+        text += "        "
 
         Dim b As Brush
 

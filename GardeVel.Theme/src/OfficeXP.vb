@@ -88,8 +88,7 @@ Public Class OfficeXP
         tf.Alignment = StringAlignment.Center
         tf.Trimming = StringTrimming.EllipsisCharacter
 
-        text += " " : text += " " : text += " " : text += " "
-        text += " " : text += " " : text += " " : text += " "
+        text += "        "
 
         Dim b As Brush
 
